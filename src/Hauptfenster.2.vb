@@ -2,8 +2,21 @@ Partial Public Class Hauptfenster
     Inherits System.Windows.Forms.Form
 
     'Spielerdaten-Struktur
+    Structure tSpielerdaten
+        'Speichert die Nummer, in der sich der Besucher befindet.
+        Dim Feld As Integer
+        Dim Aktiv As Boolean
+        Dim WartetBis As Date
+        Dim Liste As String
+        Dim Größe As Byte
+        Dim Alter As Byte
+        Dim Hotel As Boolean
+    End Structure
 
-    'Speichert die Nummer, in der sich der Besucher befindet.
+    Structure tParkdaten
+        Dim Zeit As Date
+        Dim Besucherzahl As Integer
+    End Structure
 
     ''' <summary>
     ''' Checks the height and age limits, then offers queueing with the current wait. Returns True

@@ -9,7 +9,7 @@ Partial Public Class Hauptfenster
     ''' Index of the current player in Spielerdaten. As a Byte it covers 0 to 255.
     ''' </summary>
     Private Reihe As Byte
-    Private Ini As IniDatei
+    Private Ini As New IniDatei
     Private Parkdaten As tParkdaten
     Private Attraktionendaten As List(Of Attraktion)
 
@@ -23,6 +23,30 @@ Partial Public Class Hauptfenster
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents Label6 As System.Windows.Forms.Label
 
+    Private Sub Hauptfenster_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        InitGame(Me)
+        GlobaleAttraktivität = New Attraktivität
+        Attraktionendaten = LadeAttraktionenAusIni()
+        ReDim Spielerdaten(0)
+        Reihe = 0
+        Parkdaten.Zeit = Now
+    End Sub
+
+    Private Sub Hauptfenster_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        RestoreSystem()
+    End Sub
+
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        ShowzeitenAuflisten()
+    End Sub
+
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        SpielladenFenster.ShowDialog()
+    End Sub
+
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
+        CreditFenster.ShowDialog()
+    End Sub
 
     ''' <summary>
     ''' Splits the visitor number over the rides in proportion to base weight times time-of-day
@@ -290,6 +314,17 @@ Public Function ParkEinrichtungBesuchen(Punktname As String, Dauer As Integer, P
     End If
     ' This is True whenever the visit took place and its duration was booked.
     Return geschlossen
+End Function
+''' <summary>
+''' Buses leave at busAnfang and every busInterval minutes until busende. Returns the first
+''' departure not before the park time, or the day's last departure once all have left.
+''' </summary>
+Public Function BerechneAbfahrtszeit(busAnfang As DateTime, busende As DateTime, busInterval As Integer) As DateTime
+    Dim abfahrt As DateTime = busAnfang
+    Do While abfahrt < Parkdaten.Zeit And abfahrt.AddMinutes(busInterval) <= busende
+        abfahrt = abfahrt.AddMinutes(busInterval)
+    Loop
+    Return abfahrt
 End Function
 Public Function AufDemBusWarten(PunktNr As Integer) As Boolean
     Dim busAnfang As DateTime

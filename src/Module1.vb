@@ -485,6 +485,45 @@ Module Module1
 
     End Function
 
+    Public Function HoleZeitfaktor(ByVal typ As String, ByVal zeitabschnitt As String) As Double
+
+        ' Demand of a ride type in a part of the day from HoleZeitabschnitt. Types are matched as in
+        ' HoleBasisgewicht; types without their own rows keep a factor of 1.
+        Select Case typ.ToLower() & " " & zeitabschnitt
+            Case "thrill Vormittag" : Return 0.8
+            Case "thrill Mittag" : Return 1.0
+            Case "thrill Nachmittag" : Return 1.3
+            Case "thrill Abend" : Return 1.1
+            Case "family Vormittag" : Return 1.0
+            Case "family Mittag" : Return 1.1
+            Case "family Nachmittag" : Return 1.2
+            Case "family Abend" : Return 0.7
+            Case "kinder Vormittag" : Return 1.3
+            Case "kinder Mittag" : Return 1.0
+            Case "kinder Nachmittag" : Return 1.0
+            Case "kinder Abend" : Return 0.4
+            Case "show Vormittag" : Return 0.6
+            Case "show Mittag" : Return 1.1
+            Case "show Nachmittag" : Return 1.3
+            Case "show Abend" : Return 1.2
+            Case "restaurant Vormittag" : Return 0.3
+            Case "restaurant Mittag" : Return 1.8
+            Case "restaurant Nachmittag" : Return 0.6
+            Case "restaurant Abend" : Return 1.4
+            Case "imbiss Vormittag" : Return 0.6
+            Case "imbiss Mittag" : Return 1.5
+            Case "imbiss Nachmittag" : Return 1.1
+            Case "imbiss Abend" : Return 0.8
+            Case "shop Vormittag" : Return 0.5
+            Case "shop Mittag" : Return 0.8
+            Case "shop Nachmittag" : Return 1.1
+            Case "shop Abend" : Return 1.5
+        End Select
+
+        Return 1.0
+
+    End Function
+
     Public Function IstPunktNrInListe(ByVal PunktNr As Integer, ByVal Liste As String) As Boolean
 
         Dim PunktNummer As String

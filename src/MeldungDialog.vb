@@ -1,0 +1,2 @@
+Public Class MeldungDialog
+End Class

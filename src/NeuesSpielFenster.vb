@@ -1,0 +1,2 @@
+Public Class NeuesSpielFenster
+End Class
