@@ -47,7 +47,7 @@ Partial Public Class Hauptfenster
         If Spielerdaten(Reihe).Größe < MinGröße Then
             'Information: Du bist zu klein für diese Attraktion!
             MeldungDialog.Text = "zu klein"
-            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\meldung\information.png")
+            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/meldung/information.png")
             MeldungDialog.Label1.Text = "Du bist zu klein, um bei " & Punktname & " mitzufahren."
             MeldungDialog.Cancel_Button.Visible = False
             MeldungDialog.OK_Button.Visible = True
@@ -59,7 +59,7 @@ Partial Public Class Hauptfenster
         ElseIf Spielerdaten(Reihe).Größe > MaxGröße Then
             'Information: Du bist zu groß für diese Attraktion!
             MeldungDialog.Text = "zu groß"
-            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\meldung\information.png")
+            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/meldung/information.png")
             MeldungDialog.Label1.Text = "Du bist zu groß, um bei " & Punktname & " mitzufahren."
             MeldungDialog.Cancel_Button.Visible = False
             MeldungDialog.OK_Button.Visible = True
@@ -71,7 +71,7 @@ Partial Public Class Hauptfenster
         ElseIf Spielerdaten(Reihe).Alter < MinAlter Then
             'Information: Du bist zu jung für diese Attraktion!
             MeldungDialog.Text = "zu jung"
-            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\meldung\information.png")
+            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/meldung/information.png")
             MeldungDialog.Label1.Text = "Du bist zu jung, um bei " & Punktname & " mitzufahren."
             MeldungDialog.Cancel_Button.Visible = False
             MeldungDialog.OK_Button.Visible = True
@@ -113,7 +113,7 @@ Partial Public Class Hauptfenster
             Meldung = Meldung & "Dauer: " & Dauer & " Min." & vbNewLine
             Meldung = Meldung & "Möchtest Du anstehen?"
             MeldungDialog.Text = "Attraktion besuchen: " & Punktname
-            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\meldung\frage.png")
+            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/meldung/frage.png")
             MeldungDialog.Label1.Text = Meldung
             MeldungDialog.Cancel_Button.Visible = False
             MeldungDialog.OK_Button.Visible = False
@@ -132,7 +132,7 @@ Partial Public Class Hauptfenster
                 'Video anbieten, aber nur, wenn es eines gibt
                 If Onride <> "" Then
                     MeldungDialog.Text = "Onride-Video anschauen"
-                    MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\meldung\frage.png")
+                    MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/meldung/frage.png")
                     MeldungDialog.Label1.Text = "Es gibt ein Onride-Video zu dieser Attraktion. Möchtest du es dir anschauen?"
                     MeldungDialog.Cancel_Button.Visible = False
                     MeldungDialog.OK_Button.Visible = False
@@ -168,7 +168,7 @@ Partial Public Class Hauptfenster
             If Uhrzeit > Parkdaten.Zeit Then
                 Vorstellung = True
                 MeldungDialog.Text = "Show besuchen: " & Punktname
-                MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\meldung\frage.png")
+                MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/meldung/frage.png")
                 ' Characters 12 to 16 of the date text are HH:mm only when the date is formatted
                 ' as dd.MM.yyyy HH:mm:ss.
                 MeldungDialog.Label1.Text = "Nächste Show: " & Mid(Uhrzeit, 12, 5) & vbNewLine & "Dauer: " & Dauer & vbNewLine & "Möchtest Du auf den Showbeginn warten?"
@@ -191,7 +191,7 @@ Partial Public Class Hauptfenster
         'Es sind nach parkzeit keine Shows mehr in der Liste
         If Vorstellung = False Then
             MeldungDialog.Text = "Zu spät"
-            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\meldung\information.png")
+            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/meldung/information.png")
             MeldungDialog.Label1.Text = "Heute findet keine Show mehr statt."
             MeldungDialog.Cancel_Button.Visible = False
             MeldungDialog.OK_Button.Visible = True
@@ -218,7 +218,7 @@ Partial Public Class Hauptfenster
         'Keine Bedingung
         If PunktNr = 0 OrElse IstPunktNrInListe(PunktNr, Spielerdaten(Reihe).Liste) Then
             MeldungDialog.Text = "Du besuchst: " & Punktname
-            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\meldung\frage.png")
+            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/meldung/frage.png")
             MeldungDialog.Label1.Text = "Dauer: " & Dauer & " Minuten" & vbNewLine & "Möchtest Du eine kulinarische Pause einlegen?"
             MeldungDialog.Cancel_Button.Visible = False
             MeldungDialog.OK_Button.Visible = False
@@ -234,7 +234,7 @@ Partial Public Class Hauptfenster
             ' The hotel name comes from its own Zeichen section in park.ini.
             Punkt = Ini.WertLesen("Zeichen" & PunktNr, "Name", "", 1024)
             MeldungDialog.Text = "Kein Hotelgast im " & Punkt
-            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\meldung\information.png")
+            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/meldung/information.png")
             MeldungDialog.Label1.Text = "Um diese Gastronomie zu besuchen must du Gast im " & Punkt & " sein."
             MeldungDialog.Cancel_Button.Visible = False
             MeldungDialog.OK_Button.Visible = True
@@ -258,7 +258,7 @@ Partial Public Class Hauptfenster
         Übernachten = False
         If IstPunktNrInListe(PunktNr, Spielerdaten(Reihe).Liste) = False Then
             MeldungDialog.Text = "Kein Hotelzimmer in " & Punktname & " reserviert."
-            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\meldung\information.png")
+            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/meldung/information.png")
             MeldungDialog.Label1.Text = "Du hast keine Zimmerreservierung in diesem Hotel." & vbNewLine & _
                 "Daher ist hier keine Übernachtung möglich."
             MeldungDialog.Cancel_Button.Visible = False
@@ -272,7 +272,7 @@ Partial Public Class Hauptfenster
             ' 3 the stay is taken without asking.
             If Len(Spielerdaten(Reihe).Liste) > 3 Then
                 MeldungDialog.Text = "Du besuchst: " & Punktname
-                MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\meldung\frage.png")
+                MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/meldung/frage.png")
                 MeldungDialog.Label1.Text = "Du hast noch unbesuchte Orte in deiner Liste." & vbNewLine & _
                        "Möchtest Du trotzdem hier übernachten?"
                 MeldungDialog.Cancel_Button.Visible = False
@@ -325,7 +325,7 @@ Partial Public Class Hauptfenster
         EventBesuchen = False
 
         MeldungDialog.Text = "Du besuchst: " & PunktName
-        MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\meldung\frage.png")
+        MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/meldung/frage.png")
         MeldungDialog.Label1.Text = "Dauer: " & Dauer & " Minuten" & vbNewLine & "Möchtest Du die Eventlocation besuchen?"
         MeldungDialog.Cancel_Button.Visible = False
         MeldungDialog.OK_Button.Visible = False

@@ -274,7 +274,7 @@ Public Function ParkEinrichtungBesuchen(Punktname As String, Dauer As Integer, P
     ' WartetBis unchanged.
     If Bedingung = "16Uhr" And akStunde >= 16 Then
         MeldungDialog.Text = "Zu spät"
-        MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\meldung\information.png")
+        MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/meldung/information.png")
         MeldungDialog.Label1.Text = "Diese Parkeinrichtung hat schon geschlossen."
         MeldungDialog.Cancel_Button.Visible = False
         MeldungDialog.OK_Button.Visible = True
@@ -284,7 +284,7 @@ Public Function ParkEinrichtungBesuchen(Punktname As String, Dauer As Integer, P
         MeldungDialog.ShowDialog()
     ElseIf tagende = "True" Then
         MeldungDialog.Text = "Du besuchst: " & Punktname
-        MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\meldung\frage.png")
+        MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/meldung/frage.png")
         MeldungDialog.Label1.Text = "Dauer: " & Dauer & " Minuten" & vbNewLine &
                                "Möchtest du den Tag beenden?"
         MeldungDialog.Cancel_Button.Visible = False
@@ -301,7 +301,7 @@ Public Function ParkEinrichtungBesuchen(Punktname As String, Dauer As Integer, P
         geschlossen = True
     Else
         MeldungDialog.Text = "Du besuchst: " & Punktname
-        MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\meldung\information.png")
+        MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/meldung/information.png")
         MeldungDialog.Label1.Text = "Dauer: " & Dauer & " Minuten"
         MeldungDialog.Cancel_Button.Visible = False
         MeldungDialog.OK_Button.Visible = True
@@ -354,7 +354,7 @@ Public Function AufDemBusWarten(PunktNr As Integer) As Boolean
     ' Once the computed departure is past, no waiting is offered and False is returned.
     If Parkdaten.Zeit > busabfahrt Then
         MeldungDialog.Text = "Zu spät"
-        MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\meldung\information.png")
+        MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/meldung/information.png")
         MeldungDialog.Label1.Text = "Der letzte Bus ist bereits abgefahren."
         MeldungDialog.Cancel_Button.Visible = False
         MeldungDialog.OK_Button.Visible = True
@@ -366,7 +366,7 @@ Public Function AufDemBusWarten(PunktNr As Integer) As Boolean
         If tagende = "True" Then
             'Frage nach Tagende
             MeldungDialog.Text = "Warten auf dem Bus"
-            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\meldung\frage.png")
+            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/meldung/frage.png")
             MeldungDialog.Label1.Text = "Der nächste Bus kommt am: " & busabfahrt & vbNewLine & "Möchtest Du den Tag beenden?"
             MeldungDialog.Cancel_Button.Visible = False
             MeldungDialog.OK_Button.Visible = False
@@ -380,7 +380,7 @@ Public Function AufDemBusWarten(PunktNr As Integer) As Boolean
             Spielerdaten(Reihe).WartetBis = busabfahrt
         ElseIf liste = Spielerdaten(Reihe).Liste Or Spielerdaten(Reihe).Liste = "" Then
             MeldungDialog.Text = "Warten auf dem Bus"
-            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\meldung\frage.png")
+            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/meldung/frage.png")
             MeldungDialog.Label1.Text = "Du hast noch unbesuchte Orte in deiner Liste." & vbNewLine & "Möchtest Du trotzdem auf dem Bus warten?"
             MeldungDialog.Cancel_Button.Visible = False
             MeldungDialog.OK_Button.Visible = False
@@ -394,7 +394,7 @@ Public Function AufDemBusWarten(PunktNr As Integer) As Boolean
             End If
         Else
             MeldungDialog.Text = "Warten auf dem Bus"
-            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\meldung\frage.png")
+            MeldungDialog.PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "/meldung/frage.png")
             MeldungDialog.Label1.Text = "Der nächste Bus kommt am: " & busabfahrt & vbNewLine & "Möchtest Du auf dem Bus warten?"
             MeldungDialog.Cancel_Button.Visible = False
             MeldungDialog.OK_Button.Visible = False

@@ -4,7 +4,7 @@ Imports System.Drawing.Drawing2D
 
 Public Class ShowZeitenFenster
     Private Sub ShowZeitenFenster_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim bg = Image.FromFile(My.Application.Info.DirectoryPath & "\hintergründe\display.png")
+        Dim bg = Image.FromFile(My.Application.Info.DirectoryPath & "/hintergründe/display.png")
         Me.BackgroundImage = EntferneWasserzeichen(bg)
     End Sub
 
