@@ -41,6 +41,19 @@ Friend Module Hilfe
     End Function
 
     ''' <summary>
+    ''' Runs aktion; once it shows fenster, beimZeigen runs in the window's message loop.
+    ''' </summary>
+    Friend Sub Zeigen(fenster As Form, aktion As Action, beimZeigen As Action)
+        Dim handler As EventHandler = Sub() If fenster.Visible Then fenster.BeginInvoke(beimZeigen)
+        AddHandler fenster.VisibleChanged, handler
+        Try
+            aktion()
+        Finally
+            RemoveHandler fenster.VisibleChanged, handler
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Opens a main window as the program does, then sets the park time and one player the way
     ''' the board of the game would; runs aktion and closes the window.
     ''' </summary>
