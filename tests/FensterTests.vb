@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 Public Class FensterTests
     <Fact>
     Public Sub Button1_ShowsTheBoardOfShowAndWaitingTimes()

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' What the tests share: answering MeldungDialog, the private game state of Hauptfenster that the
 ''' board of the game would set, and data files beside the built program.

@@ -1,6 +1,3 @@
-Imports System.Threading
-Imports NAudio.Wave
-
 ''' <summary>
 ''' Sound runs through NAudio on the winmm stand-in, which plays silently at about the real pace.
 ''' As in the program, the SoundManager is made on a thread with the Windows Forms context, so its
@@ -8,7 +5,7 @@ Imports NAudio.Wave
 ''' </summary>
 Public Class SoundTests
     Private Shared Function Neu() As SoundManager
-        SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         Return New SoundManager
     End Function
 
@@ -25,7 +22,7 @@ Public Class SoundTests
         Dim ende = Now.AddSeconds(sekunden)
         Do Until bis() OrElse Now > ende
             Application.DoEvents()
-            Thread.Sleep(20)
+            Threading.Thread.Sleep(20)
         Loop
         Return bis()
     End Function
@@ -64,9 +61,9 @@ Public Class SoundTests
         Assert.Equal(titel(0), Gespielt(sound))
         Assert.Same(player, Lies(sound, "MusikPlayer"))
         Assert.Equal(PlaybackState.Playing, player.PlaybackState)
-        sound.StopAll()
-        sound.PlayMusic(Wav("fehlt") & ".fehlt")
+        sound.PlayMusic(IO.Path.Combine(IO.Path.GetTempPath(), "BrideNia-fehlt.wav"))
         Assert.False(sound.IsMusicPlaying)
+        sound.StopAll()
     End Sub
 
     <Fact>
