@@ -54,6 +54,9 @@ Public Class SoundTests
         Dim titel = {Wav("eins"), Wav("zwei")}.ToList()
         GameSettings.Instance.PlaylistAktiv = New List(Of Boolean) From {False, False}
         Dim sound = Neu()
+        sound.IsMusicPlaying = True
+        sound.PlayMusic(IO.Path.Combine(IO.Path.GetTempPath(), "BrideNia-fehlt", "titel.wav"))
+        Assert.False(sound.IsMusicPlaying)
         sound.PlayMusicPlaylist(titel)
         Dim player = CType(Lies(sound, "MusikPlayer"), WaveOutEvent)
         Assert.True(Warten(Function() Not sound.PlaylistAktiv))
@@ -61,8 +64,6 @@ Public Class SoundTests
         Assert.Equal(titel(0), Gespielt(sound))
         Assert.Same(player, Lies(sound, "MusikPlayer"))
         Assert.Equal(PlaybackState.Playing, player.PlaybackState)
-        sound.PlayMusic(IO.Path.Combine(IO.Path.GetTempPath(), "BrideNia-fehlt.wav"))
-        Assert.False(sound.IsMusicPlaying)
         sound.StopAll()
     End Sub
 
