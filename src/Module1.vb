@@ -73,10 +73,10 @@ Module Module1
         TagesBesucherBasiswert = CDbl(JahresBesucher / 298)
 
         ' The factors multiply. A Saturday (1.4) in the holidays (1.5) gives 7181.2 * 2.1 ≈ 15080
-        ' before weather, temperature and wind are applied.
+        ' before weather, temperature, wind and humidity are applied.
         TagesBesucherMitFaktoren = TagesBesucherBasiswert * HoleWochentagsFaktor(Parkzeit.DayOfWeek) * HoleFerienFaktor(FerienCode) *
                                HoleWetterFaktor(AktuellesWetterCode) * HoleTemperaturFaktor(AktuelleTemperatur) *
-                               HoleWindFaktor(WindGeschwindigkeitAlsWindstärke(AktuellerWind))
+                               HoleWindFaktor(WindGeschwindigkeitAlsWindstärke(AktuellerWind)) * HoleFeuchtigkeitsFaktor(AktuelleFeuchtigkeit)
 
         ÖffnungsZeit = HoleÖffnungszeit(FerienCode, Parkzeit)
         SchließZeit = HoleSchließzeit(FerienCode, Parkzeit)

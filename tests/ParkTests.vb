@@ -16,10 +16,11 @@ Public Class ParkTests
                 ' A Wednesday at 10:00: 2140000 / 298 · 0.8 (weekday) · 1.2 (23 °C) · 1.2 (10 km/h is
                 ' force 2) arrive at 55% over 120 minutes; 10% of 1000 leave over 180 minutes.
                 Assert.Equal(1037, BerechneBesucherAndrang(99, 23, 10, 50, 1000, #10/13/2027 10:00:00 AM#))
-                ' Rain, heat or wind make fewer come; before opening and after closing there is nobody.
+                ' Rain, heat, wind or fog make fewer come; before opening and after closing there is nobody.
                 Assert.True(BerechneBesucherAndrang(32, 23, 10, 50, 1000, #10/13/2027 10:00:00 AM#) < 1037)
                 Assert.True(BerechneBesucherAndrang(99, 35, 10, 50, 1000, #10/13/2027 10:00:00 AM#) < 1037)
                 Assert.True(BerechneBesucherAndrang(99, 23, 80, 50, 1000, #10/13/2027 10:00:00 AM#) < 1037)
+                Assert.True(BerechneBesucherAndrang(99, 23, 10, 100, 1000, #10/13/2027 10:00:00 AM#) < 1037)
                 Assert.Equal(0, BerechneBesucherAndrang(99, 23, 10, 50, 1000, #10/13/2027 8:00:00 AM#))
                 Assert.Equal(0, BerechneBesucherAndrang(99, 23, 10, 50, 1000, #10/13/2027 6:30:00 PM#))
             End Sub)
