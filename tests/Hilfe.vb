@@ -17,23 +17,16 @@ Friend Module Hilfe
     Friend Function Antworten(aktion As Action, ParamArray knöpfe() As String) As List(Of String)
         Dim m = Meldung()
         Dim gesagt As New List(Of String)
-        Dim handler As EventHandler =
+        Zeigen(m, aktion,
             Sub()
-                If Not m.Visible Then Return
                 Dim knopf As Button = m.OK_Button
                 If gesagt.Count < knöpfe.Length AndAlso knöpfe(gesagt.Count) = "Ja" Then knopf = m.Button2
                 If gesagt.Count < knöpfe.Length AndAlso knöpfe(gesagt.Count) = "Nein" Then knopf = m.Button3
                 gesagt.Add(m.Text & "|" & m.Label1.Text)
                 ' An unexpected dialog or a hidden button closes with Cancel, so no test hangs.
                 If gesagt.Count > knöpfe.Length OrElse Not knopf.Visible Then knopf = m.Cancel_Button : knopf.Visible = True
-                m.BeginInvoke(Sub() knopf.PerformClick())
-            End Sub
-        AddHandler m.VisibleChanged, handler
-        Try
-            aktion()
-        Finally
-            RemoveHandler m.VisibleChanged, handler
-        End Try
+                knopf.PerformClick()
+            End Sub)
         Assert.Equal(knöpfe.Length, gesagt.Count)
         Return gesagt
     End Function
