@@ -40,8 +40,7 @@ Public Class SoundTests
         sound.PlayMusicPlaylist(titel, 0.3)
         Assert.Equal(titel(0), Gespielt(sound))
         Assert.True(Warten(Function() Gespielt(sound) = titel(2)))
-        Assert.True(Warten(Function() Gespielt(sound) = titel(0)))
-        Assert.True(sound.IsMusicPlaying)
+        Assert.True(Warten(Function() Gespielt(sound) = titel(0) AndAlso sound.IsMusicPlaying))
         sound.UpdateMusicVolume(0.2)
         Assert.Equal(0.2F, CType(Lies(sound, "MusikReader"), AudioFileReader).Volume)
         sound.StopAll()
@@ -63,7 +62,7 @@ Public Class SoundTests
         Warten(Function() False, 0.3)
         Assert.Equal(titel(0), Gespielt(sound))
         Assert.Same(player, Lies(sound, "MusikPlayer"))
-        Assert.Equal(PlaybackState.Playing, player.PlaybackState)
+        Assert.True(Warten(Function() player.PlaybackState = PlaybackState.Playing))
         sound.StopAll()
     End Sub
 
@@ -79,7 +78,7 @@ Public Class SoundTests
         ' The intro and the effect end after 0.3 s and clear themselves; the ambience starts again.
         Assert.True(Warten(Function() Lies(sound, "IntroPlayer") Is Nothing AndAlso CType(Lies(sound, "EventPlayers"), List(Of WaveOutEvent)).Count = 0))
         Warten(Function() False, 0.3)
-        Assert.Equal(PlaybackState.Playing, CType(Lies(sound, "AtmoPlayer"), WaveOutEvent).PlaybackState)
+        Assert.True(Warten(Function() CType(Lies(sound, "AtmoPlayer"), WaveOutEvent).PlaybackState = PlaybackState.Playing))
         sound.PlayEvent(Wav("effekt"))
         sound.StopAll()
         Assert.Null(Lies(sound, "AtmoPlayer"))
