@@ -86,15 +86,14 @@ Module Punktesystem
         Text &= "Alle Ereignisse erfüllt: " & BoolText(AlleEreignisseErfüllt) & vbCrLf
         Text &= "Park rechtzeitig verlassen: " & BoolText(ParkRechtzeitigVerlassen) & vbCrLf
 
-        ' Runs after the Tagespunkte line is built, so that line shows the total without the bonus
-        ' and Endpunktzahl includes it, e.g. 340 then 540. Calling Zusammenfassung twice adds the
-        ' bonus twice.
-        Dim perfekt As Integer = BerechneTagesabschluss()
+        ' The bonus counts in Endpunktzahl only and is not added to Gesamtpunkte, so the summary
+        ' shows the same figures each time it is built, e.g. Tagespunkte 340 and Endpunktzahl 540.
+        Dim perfekt As Integer = If(AlleListenpunkteErreicht AndAlso AlleEreignisseErfüllt AndAlso ParkRechtzeitigVerlassen, PunktePerfekterTagBonus, 0)
         If perfekt > 0 Then
             Text &= "Perfekter Tag Bonus: +" & perfekt & vbCrLf
         End If
 
-        Text &= "Endpunktzahl: " & Gesamtpunkte
+        Text &= "Endpunktzahl: " & (Gesamtpunkte + perfekt)
 
         Return Text
     End Function

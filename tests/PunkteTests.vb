@@ -20,6 +20,8 @@ Public Class PunkteTests
             ParkRechtzeitigVerlassen = True
             Assert.Equal("Tagespunkte: 35" & vbCrLf & "Alle Listenpunkte erreicht: Ja" & vbCrLf & "Alle Ereignisse erfüllt: Ja" & vbCrLf &
                          "Park rechtzeitig verlassen: Ja" & vbCrLf & "Perfekter Tag Bonus: +200" & vbCrLf & "Endpunktzahl: 235", Zusammenfassung())
+            ' Shown again, the summary keeps its figures: the bonus is not added a second time.
+            Assert.Equal(Zusammenfassung(), Zusammenfassung())
         Finally
             Gesamtpunkte = 0
             AlleListenpunkteErreicht = False
