@@ -285,10 +285,10 @@ Partial Public Class Hauptfenster
             If MeldungDialog.DialogResult = DialogResult.Yes Or Len(Spielerdaten(Reihe).Liste) = 3 Then
                 ' Index of the next day in Öffnungszeiten, which holds one character per day of a
                 ' leap year. In other years days after February 28 shift up by one: a night
-                ' starting on March 1 gives 60 + 1 + 1 = 62, the position of March 2 in a 366-day
-                ' year.
-                Tag = Parkdaten.Zeit.DayOfYear + 1
-                If Tag > 59 And Date.IsLeapYear(Parkdaten.Zeit.Year) = False Then
+                ' starting on March 1 gives 61 + 1 = 62, the position of March 2 in a 366-day
+                ' year. A night starting on December 31 reads January 1, position 1.
+                Tag = Parkdaten.Zeit.AddDays(1).DayOfYear
+                If Tag > 59 And Date.IsLeapYear(Parkdaten.Zeit.AddDays(1).Year) = False Then
                     Tag = Tag + 1
                 End If
 
