@@ -5,6 +5,9 @@ Imports System.Threading
 Public Class SoundManager
     Private MusikReader As AudioFileReader
     Private MusikPlayer As WaveOutEvent
+    ' The music is started and stopped on the UI thread and on the worker threads of MusikFertig,
+    ' so each takes this lock while it changes MusikReader and MusikPlayer.
+    Private ReadOnly MusikSperre As New Object
     Private AtmoReader As AudioFileReader
     Private AtmoPlayer As WaveOutEvent
     Private IntroReader As AudioFileReader
@@ -35,34 +38,38 @@ Public Class SoundManager
             IsMusicPlaying = False
             Return
         End If
-        ' StopMusic detaches MusikFertig before stopping, so replacing or stopping a track by hand
-        ' never triggers the next-track logic.
-        StopMusic()
+        SyncLock MusikSperre
+            ' StopMusic detaches MusikFertig before stopping, so replacing or stopping a track by
+            ' hand never triggers the next-track logic.
+            StopMusic()
 
-        MusikReader = New AudioFileReader(datei)
-        MusikReader.Volume = volume
-        MusikPlayer = New WaveOutEvent()
-        MusikPlayer.Init(MusikReader)
+            MusikReader = New AudioFileReader(datei)
+            MusikReader.Volume = volume
+            MusikPlayer = New WaveOutEvent()
+            MusikPlayer.Init(MusikReader)
 
-        AddHandler MusikPlayer.PlaybackStopped, AddressOf MusikFertig
-        IsMusicPlaying = True
-        MusikPlayer.Play()
+            AddHandler MusikPlayer.PlaybackStopped, AddressOf MusikFertig
+            IsMusicPlaying = True
+            MusikPlayer.Play()
+        End SyncLock
     End Sub
 
     Public Sub StopMusic()
-        If MusikPlayer IsNot Nothing Then
-            RemoveHandler MusikPlayer.PlaybackStopped, AddressOf MusikFertig
-            MusikPlayer.Stop()
-            MusikPlayer.Dispose()
-            MusikPlayer = Nothing
-        End If
+        SyncLock MusikSperre
+            If MusikPlayer IsNot Nothing Then
+                RemoveHandler MusikPlayer.PlaybackStopped, AddressOf MusikFertig
+                MusikPlayer.Stop()
+                MusikPlayer.Dispose()
+                MusikPlayer = Nothing
+            End If
 
-        If MusikReader IsNot Nothing Then
-            MusikReader.Dispose()
-            MusikReader = Nothing
-        End If
+            If MusikReader IsNot Nothing Then
+                MusikReader.Dispose()
+                MusikReader = Nothing
+            End If
 
-        IsMusicPlaying = False
+            IsMusicPlaying = False
+        End SyncLock
 
     End Sub
 
@@ -111,8 +118,9 @@ Public Class SoundManager
         IntroPlayer = New WaveOutEvent()
         IntroPlayer.Init(IntroReader)
         IntroPlayer.Play()
-        AddHandler IntroPlayer.PlaybackStopped, Sub()
-                                                    StopIntro()
+        ' Only the intro that is still current stops itself; one replaced by a new PlayIntro does not.
+        AddHandler IntroPlayer.PlaybackStopped, Sub(sender, e)
+                                                    If IntroPlayer Is sender Then StopIntro()
                                                 End Sub
 
     End Sub
@@ -163,10 +171,11 @@ Public Class SoundManager
 
     ' === Neu: Playlist-Funktion ===
     Public Sub PlayMusicPlaylist(dateien As List(Of String), Optional volume As Single = 0.6)
-        ' The list is stored by reference. An empty list throws at index 0, and the first entry
-        ' plays even if its playlistaktiv flag is off.
+        ' The list is stored by reference. An empty list throws at index 0. Play starts at the
+        ' first entry whose playlistaktiv flag is on, or at the first entry when none is.
         MusikPlaylist = dateien
-        MusikIndex = 0
+        MusikIndex = Setting.playlistaktiv.IndexOf(True, 0, dateien.Count)
+        If MusikIndex < 0 Then MusikIndex = 0
         PlaylistAktiv = True
         IsMusicPlaying = True
         PlayMusic(MusikPlaylist(MusikIndex), volume)
@@ -199,13 +208,17 @@ Public Class SoundManager
 
             Loop While Setting.playlistaktiv(MusikIndex) = False
 
-            ' Runs on a worker thread after 100 ms and uses the default volume of 0.6, not the
-            ' volume passed to PlayMusicPlaylist.
+            ' Runs on a worker thread after 100 ms, at the volume of the track that ended, unless
+            ' the music was stopped or replaced by hand in the meantime.
             Task.Run(Sub()
 
                          Thread.Sleep(100)
-                         IsMusicPlaying = True
-                         PlayMusic(MusikPlaylist(MusikIndex))
+                         SyncLock MusikSperre
+                             If MusikPlayer Is sender Then
+                                 IsMusicPlaying = True
+                                 PlayMusic(MusikPlaylist(MusikIndex), MusikReader.Volume)
+                             End If
+                         End SyncLock
 
                      End Sub)
 
@@ -213,11 +226,13 @@ Public Class SoundManager
 
             Task.Run(Sub()
                          Thread.Sleep(100)
-                         If MusikReader IsNot Nothing AndAlso MusikPlayer IsNot Nothing Then
-                             MusikReader.Position = 0
-                             IsMusicPlaying = True
-                             MusikPlayer.Play()
-                         End If
+                         SyncLock MusikSperre
+                             If MusikPlayer Is sender Then
+                                 MusikReader.Position = 0
+                                 IsMusicPlaying = True
+                                 MusikPlayer.Play()
+                             End If
+                         End SyncLock
                      End Sub)
 
 
@@ -226,9 +241,11 @@ Public Class SoundManager
     End Sub
 
     Public Sub UpdateMusicVolume(newVolume As Single)
-        If MusikReader IsNot Nothing Then
-            MusikReader.Volume = newVolume
-        End If
+        SyncLock MusikSperre
+            If MusikReader IsNot Nothing Then
+                MusikReader.Volume = newVolume
+            End If
+        End SyncLock
     End Sub
     Public Sub UpdateAtmoVolume(newVolume As Single)
         If AtmoReader IsNot Nothing Then
