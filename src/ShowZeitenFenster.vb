@@ -4,8 +4,9 @@ Imports System.Drawing.Drawing2D
 
 Public Class ShowZeitenFenster
     Private Sub ShowZeitenFenster_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim bg = Image.FromFile(My.Application.Info.DirectoryPath & "/hintergründe/display.png")
-        Me.BackgroundImage = EntferneWasserzeichen(bg)
+        Using bg = Image.FromFile(My.Application.Info.DirectoryPath & "/hintergründe/display.png")
+            Me.BackgroundImage = EntferneWasserzeichen(bg)
+        End Using
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
