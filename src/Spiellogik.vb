@@ -1,4 +1,4 @@
-Module Module1
+Module Spiellogik
 
     Dim Ini As New IniDatei
     Private Const JahresBesucher As Double = 2140000
