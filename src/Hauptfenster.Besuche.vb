@@ -25,13 +25,13 @@ Partial Public Class Hauptfenster
     Public Function AttraktionBesuchen(Punktname As String, Dauer As Integer, ZeichenNr As Integer) As Boolean
         Dim Ankunft As Date
         Dim Meldung, ErsteFahrt As String
-        Dim Wartezeit, Attraktivität As Integer
+        Dim Wartezeit, ErsteFahrtMinute As Integer
         Dim Onride As String
         Dim WartezeitProAttraktion As Dictionary(Of Attraktion, Integer)
         Dim ausgewaehlteAttraktion As Attraktion = Nothing
 
         ErsteFahrt = Ini.WertLesen("Basisdaten", "ErsteFahrt", "", 1024)
-        Attraktivität = ZeichenAlsZahl(ErsteFahrt)
+        ErsteFahrtMinute = ZeichenAlsZahl(ErsteFahrt)
         'Punktdaten aus der INI holen
         Meldung = ""
         AttraktionBesuchen = False
@@ -41,7 +41,7 @@ Partial Public Class Hauptfenster
         Dim MinGröße As Byte = Val(Ini.WertLesen("Zeichen" & ZeichenNr, "MinGröße", 0, 1024))
         Dim MaxGröße As Byte = Val(Ini.WertLesen("Zeichen" & ZeichenNr, "MaxGröße", 255, 1024))
         Dim MinAlter As Byte = Val(Ini.WertLesen("Zeichen" & ZeichenNr, "MinAlter", 0, 1024))
-        Dim Office As Integer = Val(Ini.WertLesen("Zeichen" & ZeichenNr, "Ausgang", 0, 1024))
+        Dim Ausgang As Integer = Val(Ini.WertLesen("Zeichen" & ZeichenNr, "Ausgang", 0, 1024))
         Onride = Ini.WertLesen("Zeichen" & ZeichenNr, "Link", "", 1024)
         ' The checks run in this order and only the first failing one is reported.
         If Spielerdaten(Reihe).Größe < MinGröße Then
@@ -82,8 +82,8 @@ Partial Public Class Hauptfenster
             Return False
         Else
             'Ankunftszeit setzten
-            If Parkdaten.Zeit < Parkdaten.Zeit.Date.AddMinutes(Attraktivität) Then
-                Ankunft = Parkdaten.Zeit.Date.AddMinutes(Attraktivität)
+            If Parkdaten.Zeit < Parkdaten.Zeit.Date.AddMinutes(ErsteFahrtMinute) Then
+                Ankunft = Parkdaten.Zeit.Date.AddMinutes(ErsteFahrtMinute)
                 Meldung = "Erste Fahrt: " & Ankunft & vbNewLine
             Else
                 Ankunft = Parkdaten.Zeit
@@ -93,10 +93,10 @@ Partial Public Class Hauptfenster
             Punkt = AttraktivitätAusAttraktionendaten(Punktname)
             ' Waits are computed for the current park hour, not the hour of Ankunft.
             WartezeitProAttraktion = BerechneWartezeiten(Attraktionendaten, Parkdaten.Besucherzahl, Parkdaten.Zeit.Hour, GlobaleAttraktivität)
-            For Each punktNamedic As Attraktion In Attraktionendaten
-                If punktNamedic.Name.Equals(
+            For Each Platz As Attraktion In Attraktionendaten
+                If Platz.Name.Equals(
                     Punktname, StringComparison.OrdinalIgnoreCase) Then
-                    ausgewaehlteAttraktion = punktNamedic
+                    ausgewaehlteAttraktion = Platz
                     Exit For
                 End If
             Next
@@ -125,8 +125,8 @@ Partial Public Class Hauptfenster
                 ' Arrival 10:00, wait 25 and Dauer 5 keep the figure busy until 10:30.
                 Spielerdaten(Reihe).WartetBis = Ankunft.AddMinutes(Wartezeit + Dauer)
                 ' A nonzero Ausgang moves the figure to that field after the ride.
-                If Office <> 0 Then
-                    Spielerdaten(Reihe).Feld = Office
+                If Ausgang <> 0 Then
+                    Spielerdaten(Reihe).Feld = Ausgang
                 End If
                 AttraktionBesuchen = True
                 'Video anbieten, aber nur, wenn es eines gibt
@@ -208,12 +208,10 @@ Partial Public Class Hauptfenster
     ''' restaurant can be visited.
     ''' </summary>
     Public Function GastronomieBesuchen(Punktname As String, Dauer As Integer, Bedingung As String) As Boolean
-        Dim Murks As String
         Dim Punkt As String
         Dim PunktNr As Integer
         Ini.Pfad = My.Application.Info.DirectoryPath & "\data\park.ini"
         PunktNr = Val(Bedingung)
-        Murks = Mid(ZahlAlsZeichen(PunktNr), 3, 2)
         GastronomieBesuchen = False
         'Keine Bedingung
         If PunktNr = 0 OrElse IstPunktNrInListe(PunktNr, Spielerdaten(Reihe).Liste) Then
@@ -230,7 +228,7 @@ Partial Public Class Hauptfenster
                 Spielerdaten(Reihe).WartetBis = Parkdaten.Zeit.AddMinutes(Dauer)
                 GastronomieBesuchen = True
             End If
-        Else 'Hier braucht die Figur ein Zimmer im Murks
+        Else 'Hier braucht die Figur ein Zimmer im Hotel
             ' The hotel name comes from its own Zeichen section in park.ini.
             Punkt = Ini.WertLesen("Zeichen" & PunktNr, "Name", "", 1024)
             MeldungDialog.Text = "Kein Hotelgast im " & Punkt

@@ -2,7 +2,7 @@ Partial Public Class Hauptfenster
     Inherits System.Windows.Forms.Form
 
 
-    ' Attraktionsbaanalyse
+    ' Attraktionsanalyse
     Private GlobaleAttraktivität As Attraktivität
     Private Spielerdaten() As tSpielerdaten
     ''' <summary>
@@ -334,7 +334,7 @@ Public Function AufDemBusWarten(PunktNr As Integer) As Boolean
     Dim tagende As String
     Dim busabfahrt As DateTime
     Dim t As Integer
-    Dim Hecht As Boolean
+    Dim Wartet As Boolean
     Dim liste As String
 
     Ini.Pfad = My.Application.Info.DirectoryPath & "\data\park.ini"
@@ -348,7 +348,7 @@ Public Function AufDemBusWarten(PunktNr As Integer) As Boolean
     zeit = Ini.WertLesen("Basisdaten", "BusInterval", "", 1024)
     busInterval = ZeichenAlsZahl(zeit)
     busabfahrt = BerechneAbfahrtszeit(busAnfang, busende, busInterval)
-    Hecht = False
+    Wartet = False
     tagende = Ini.WertLesen("Zeichen" & PunktNr, "Tagende", "", 1024)
     liste = "E" & Ini.WertLesen("Basisdaten", "Fahrkarte", "", 1024)
     ' Once the computed departure is past, no waiting is offered and False is returned.
@@ -390,7 +390,7 @@ Public Function AufDemBusWarten(PunktNr As Integer) As Boolean
             MeldungDialog.ShowDialog()
             If MeldungDialog.DialogResult = DialogResult.Yes Then
                 Spielerdaten(Reihe).WartetBis = busabfahrt
-                Hecht = True
+                Wartet = True
             End If
         Else
             MeldungDialog.Text = "Warten auf dem Bus"
@@ -404,13 +404,13 @@ Public Function AufDemBusWarten(PunktNr As Integer) As Boolean
             MeldungDialog.ShowDialog()
             If MeldungDialog.DialogResult = DialogResult.Yes Then
                 Spielerdaten(Reihe).WartetBis = busabfahrt
-                Hecht = True
+                Wartet = True
             End If
         End If
 
     End If
     ' This is True only when the player agreed to wait in a branch without Tagende. The Tagende
     ' branch sets WartetBis but still returns False.
-    Return Hecht
+    Return Wartet
 End Function
 End Class
