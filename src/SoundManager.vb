@@ -26,7 +26,7 @@ Public Class SoundManager
     Public Property IsEreignisPlaying As Boolean = False
 
     ''' <summary>
-    ''' Declared As Object, so playlistaktiv is resolved at run time. It must be indexable with at
+    ''' Declared As Object, so PlaylistAktiv is resolved at run time. It must be indexable with at
     ''' least one entry per playlist file.
     ''' </summary>
     Dim Setting As Object = GameSettings.Instance
@@ -169,12 +169,12 @@ Public Class SoundManager
         EventPlayers.Clear()
     End Sub
 
-    ' === Neu: Playlist-Funktion ===
+    ' === Playlist-Funktion ===
     Public Sub PlayMusicPlaylist(dateien As List(Of String), Optional volume As Single = 0.6)
         ' The list is stored by reference. An empty list throws at index 0. Play starts at the
-        ' first entry whose playlistaktiv flag is on, or at the first entry when none is.
+        ' first entry whose PlaylistAktiv flag is on, or at the first entry when none is.
         MusikPlaylist = dateien
-        MusikIndex = Setting.playlistaktiv.IndexOf(True, 0, dateien.Count)
+        MusikIndex = Setting.PlaylistAktiv.IndexOf(True, 0, dateien.Count)
         If MusikIndex < 0 Then MusikIndex = 0
         PlaylistAktiv = True
         IsMusicPlaying = True
@@ -189,8 +189,7 @@ Public Class SoundManager
         ' Counts the enabled tracks. With none enabled, the playlist turns off and the current
         ' track loops instead.
         For Musik As Integer = 1 To MusikPlaylist.Count
-            Dim Einschlafway As Boolean = Setting.playlistaktiv(Musik - 1)
-            If Einschlafway Then
+            If Setting.PlaylistAktiv(Musik - 1) Then
                 AnzahlMusikAktiv += 1
             End If
         Next
@@ -206,7 +205,7 @@ Public Class SoundManager
                 MusikIndex += 1
                 If MusikIndex >= MusikPlaylist.Count Then MusikIndex = 0
 
-            Loop While Setting.playlistaktiv(MusikIndex) = False
+            Loop While Setting.PlaylistAktiv(MusikIndex) = False
 
             ' Runs on a worker thread after 100 ms, at the volume of the track that ended, unless
             ' the music was stopped or replaced by hand in the meantime.

@@ -3,7 +3,7 @@ Public Class SpielladenFenster
     Private Sub SpielladenFenster_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Hidden auto-sizing Label1 measures each header text in the list font; the column gets
         ' that width plus 120 pixels.
-        For i = 0 To LISTVIEW1.Columns.Count - 1 'BREITE DER SPALTEN AUSRECHNEN
+        For i = 0 To ListView1.Columns.Count - 1 'BREITE DER SPALTEN AUSRECHNEN
             Label1.Text = ListView1.Columns(i).Text
             ListView1.Columns(i).Width = Label1.Width + 120
         Next
@@ -29,27 +29,27 @@ Public Class SpielladenFenster
             Else
                 ListView1.Items.Add(i)
             End If
-            Dim hilfevar As String = Ini.WertLesen("Spielstand" & i, "000000", "", 1024)
+            Dim Wert As String = Ini.WertLesen("Spielstand" & i, "000000", "", 1024)
             ' Empty or unreadable slots keep only their first column, which keeps OK disabled.
-            If hilfevar <> "" And hilfevar <> "Lesefehler" Then
-                Dim hÜ As Integer = ZeichenAlsZahl(hilfevar)
-                Dim Timestamp As DateTime = DateTime.FromOADate(hÜ)
-                hilfevar = Ini.WertLesen("Spielstand" & i, "000001", "", 1024)
-                hÜ = ZeichenAlsZahl(hilfevar)
+            If Wert <> "" And Wert <> "Lesefehler" Then
+                Dim Zahl As Integer = ZeichenAlsZahl(Wert)
+                Dim Timestamp As DateTime = DateTime.FromOADate(Zahl)
+                Wert = Ini.WertLesen("Spielstand" & i, "000001", "", 1024)
+                Zahl = ZeichenAlsZahl(Wert)
                 ' Seconds divided by 86400 give a day fraction, e.g. 43200 becomes 0.5, shown as
                 ' 12:00.
-                Dim Uhrzeit As DateTime = DateTime.FromOADate(hÜ / 86400)
+                Dim Uhrzeit As DateTime = DateTime.FromOADate(Zahl / 86400)
                 ' Sub-items must follow the column order.
                 ListView1.Items(i).SubItems.Add(Timestamp & " " & Uhrzeit)
-                hilfevar = Ini.WertLesen("Spielstand" & i, "00000C", "", 1024)
-                hÜ = ZeichenAlsZahl(hilfevar)
-                ListView1.Items(i).SubItems.Add(hÜ)
-                hilfevar = Ini.WertLesen("Spielstand" & i, "00000E", "", 1024)
-                hÜ = ZeichenAlsZahl(hilfevar)
-                ListView1.Items(i).SubItems.Add(hÜ)
-                hilfevar = Ini.WertLesen("Spielstand" & i, "000003", "", 1024)
-                hÜ = ZeichenAlsZahl(hilfevar)
-                Dim Datum As DateTime = DateTime.FromOADate(hÜ / 86400)
+                Wert = Ini.WertLesen("Spielstand" & i, "00000C", "", 1024)
+                Zahl = ZeichenAlsZahl(Wert)
+                ListView1.Items(i).SubItems.Add(Zahl)
+                Wert = Ini.WertLesen("Spielstand" & i, "00000E", "", 1024)
+                Zahl = ZeichenAlsZahl(Wert)
+                ListView1.Items(i).SubItems.Add(Zahl)
+                Wert = Ini.WertLesen("Spielstand" & i, "000003", "", 1024)
+                Zahl = ZeichenAlsZahl(Wert)
+                Dim Datum As DateTime = DateTime.FromOADate(Zahl / 86400)
                 ListView1.Items(i).SubItems.Add(Datum) 'Datum
             End If
         Next

@@ -395,29 +395,29 @@ Module Spiellogik
 
     Public Function NächsteShow(ByVal AktuelleZeit As DateTime, ByVal CodierteZeiten As String) As DateTime
 
-        Dim Stunde As Integer
+        Dim Minuten As Integer
         Dim Zeitpunkt As DateTime
-        Dim UhrzeigtGefunden As Boolean
+        Dim UhrzeitGefunden As Boolean
         Dim Position As Integer
 
-        UhrzeigtGefunden = False
+        UhrzeitGefunden = False
         ' Entries are two characters each and must be in ascending time order, because the first
         ' one later than now is taken.
         For Position = 1 To Len(CodierteZeiten) Step 2
-            Stunde = ZeichenAlsZahl(Mid(CodierteZeiten, Position, 2))
+            Minuten = ZeichenAlsZahl(Mid(CodierteZeiten, Position, 2))
             ' The decoded value is divided by 1440, the number of minutes in a day, so it counts
             ' minutes after midnight. For example, 630 gives 10:30 on the current date.
-            Zeitpunkt = DateTime.FromOADate(Int(AktuelleZeit.ToOADate) + Stunde / 1440)
+            Zeitpunkt = DateTime.FromOADate(Int(AktuelleZeit.ToOADate) + Minuten / 1440)
             If Zeitpunkt > AktuelleZeit Then
-                UhrzeigtGefunden = True
+                UhrzeitGefunden = True
                 Exit For
             End If
         Next
 
         ' If every show today is already over, the first entry on the following day is returned.
-        If Not UhrzeigtGefunden Then
-            Stunde = ZeichenAlsZahl(Mid(CodierteZeiten, 1, 2))
-            Zeitpunkt = DateTime.FromOADate(Int(AktuelleZeit.ToOADate) + 1 + Stunde / 1440)
+        If Not UhrzeitGefunden Then
+            Minuten = ZeichenAlsZahl(Mid(CodierteZeiten, 1, 2))
+            Zeitpunkt = DateTime.FromOADate(Int(AktuelleZeit.ToOADate) + 1 + Minuten / 1440)
         End If
 
         Return Zeitpunkt
