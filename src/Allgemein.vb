@@ -73,7 +73,7 @@ Module Allgemein
     Public Function QuersummeAusZeichenkette(kette As String) As Integer
         Dim Summe As Integer = 0
         For i As Integer = 1 To Len(kette)
-            Summe += AscW(CStr(Mid(kette, i, 1)))
+            Summe += AscW(Mid(kette, i, 1))
         Next
         Return Summe
     End Function

@@ -102,8 +102,7 @@ Public Function BerechneWartezeiten(attraktionen As List(Of Attraktion), besuche
 
     For Each a In attraktionen
         Dim nachfrage As Double = nachfragen(a)
-        Dim kapazitätProStunde As Double = a.KapazitätProStunde
-        Dim faktor = nachfrage / kapazitätProStunde
+        Dim faktor = nachfrage / a.KapazitätProStunde
         ' CInt rounds to the nearest integer, with halves going to the even number. Example: a
         ' demand of 600 at a capacity of 1200 gives a factor of 0.5, so 30 minutes.
         Dim minuten As Integer = CInt(faktor * 60)
@@ -168,11 +167,9 @@ End Function
 ''' </summary>
 Public Function AttraktivitätAusAttraktionendaten(name As String) As Double
 
-    Dim attr As Attraktivität = GlobaleAttraktivität
-
     For Each a In Attraktionendaten
         If a.Name.Equals(name, StringComparison.OrdinalIgnoreCase) Then
-            Return HoleBasisgewicht(a.Typ, attr)
+            Return HoleBasisgewicht(a.Typ, GlobaleAttraktivität)
         End If
     Next
     Return 1
@@ -191,7 +188,7 @@ Public Sub ShowzeitenAuflisten()
     ShowZeitenFenster.Label4.Text = ""
     ShowZeitenFenster.Label5.Text = ""
     ShowZeitenFenster.Label6.Text = ""
-    'Öffnungszeiten von Shows und
+    'Öffnungszeiten von Shows und Wartezeiten der Attraktionen
     For i As Integer = 100 To 699
         Einrichtung = Ini.WertLesen("Zeichen" & i, "Kategorie", "", 1024)
         Select Case Einrichtung
@@ -229,9 +226,7 @@ Public Sub ShowzeitenAuflisten()
                 Name = Ini.WertLesen("Zeichen" & i, "Name", "", 1024)
                 gefunden = False
                 schliessen = True
-                Dim attraktivität As Attraktivität = GlobaleAttraktivität
-                Dim stunde As Integer = Parkdaten.Zeit.Hour
-                Dim wartezeiten = BerechneWartezeiten(Attraktionendaten, Parkdaten.Besucherzahl, stunde, attraktivität)
+                Dim wartezeiten = BerechneWartezeiten(Attraktionendaten, Parkdaten.Besucherzahl, Parkdaten.Zeit.Hour, GlobaleAttraktivität)
                 For Each Platz In Attraktionendaten
                     ' Kinder rides get no queue line. Rides not found in Attraktionendaten are
                     ' left out.

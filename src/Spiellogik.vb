@@ -70,7 +70,7 @@ Module Spiellogik
         If FerienCode = "!"c Then Return 0
 
         ' Base daily crowd: 2140000 / 298 ≈ 7181.2 visitors.
-        TagesBesucherBasiswert = CDbl(JahresBesucher / 298)
+        TagesBesucherBasiswert = JahresBesucher / 298
 
         ' The factors multiply. A Saturday (1.4) in the holidays (1.5) gives 7181.2 * 2.1 ≈ 15080
         ' before weather, temperature, wind and humidity are applied.
