@@ -162,8 +162,8 @@ Partial Public Class Hauptfenster
         ' Zeiten holds two-character codes, each decoded to minutes after midnight. The first code
         ' later than the park time is offered, so the codes must be in ascending order; an empty
         ' string offers no show.
-        For Sendezeit = 1 To Len(Zeiten) Step 2
-            Zeit = ZeichenAlsZahl(Mid(Zeiten, Sendezeit, 2))
+        For Position = 1 To Len(Zeiten) Step 2
+            Zeit = ZeichenAlsZahl(Mid(Zeiten, Position, 2))
             Uhrzeit = Parkdaten.Zeit.Date.AddMinutes(Zeit)
             If Uhrzeit > Parkdaten.Zeit Then
                 Vorstellung = True
